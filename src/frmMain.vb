@@ -56,7 +56,8 @@ Public Class frmMain
 
     ''' <summary>
     ''' Each tick runs one step and then advances the counter: banner, pause, banner, pause,
-    ''' headline, end banner, hide. SynchronizingObject is the form, so this runs on the UI thread.
+    ''' headline, end banner, hide. The hide step leaves the counter at 0, so the next display
+    ''' starts with the banner. SynchronizingObject is the form, so this runs on the UI thread.
     ''' </summary>
     Private Sub timShowText_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles timShowText.Elapsed
         Dim WWidth As Integer = CInt(Me.Width / 2)
@@ -91,6 +92,7 @@ Public Class frmMain
                 NewsSokuCnt = 0
                 timShowText.Enabled = False
                 Me.Visible = False
+                Exit Sub
         End Select
         NewsSokuCnt = NewsSokuCnt + 1
     End Sub
