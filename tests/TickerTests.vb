@@ -145,23 +145,15 @@ Public Class TickerTests
     End Sub
 
     <Fact>
-    Public Sub NowGetReadsTheFeedAndShowsIt()
-        Dim f = StartMain(Rdf("今の見出し"))
-        f.timCheck.Enabled = False
-        f.mnuNowGet.PerformClick()
-        Assert.Equal(vbNewLine & "今の見出し", Headline(f))
-        Assert.True(f.Visible)
-        PumpUntil(Function() f.NewsSokuCnt = 1)
-    End Sub
-
-    <Fact>
-    Public Sub OnlyTheTitleRightAfterTheFirstItemStartTagIsTheHeadline()
+    Public Sub NowGetShowsOnlyTheTitleRightAfterTheFirstItemStartTag()
         Dim f = StartMain(Feed("rss.xml", "<rss version=""2.0""><channel><title>チャンネル</title>" &
             "<image><title>画像</title></image><item><link>x</link><title>後ろの題</title></item>" &
             "<item><title>見出し</title></item><item><title>三つ目</title></item></channel></rss>"))
         f.timCheck.Enabled = False
         f.mnuNowGet.PerformClick()
         Assert.Equal(vbNewLine & "見出し", Headline(f))
+        Assert.True(f.Visible)
+        PumpUntil(Function() f.NewsSokuCnt = 1)
     End Sub
 
     <Fact>
