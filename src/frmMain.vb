@@ -128,7 +128,7 @@ Public Class frmMain
                         flgitem_cnt += 1
                         '2つ目以降のtitleを処理しないアルゴリズム
                         If flgitem_cnt = 1 Then
-                            NowRSS += vbNewLine & xmlrdr.ReadInnerXml
+                            NowRSS += vbNewLine & xmlrdr.ReadString
                         End If
                     End If
                     item = xmlrdr.Name

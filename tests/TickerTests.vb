@@ -145,13 +145,13 @@ Public Class TickerTests
     End Sub
 
     <Fact>
-    Public Sub NowGetShowsOnlyTheTitleRightAfterTheFirstItemStartTag()
+    Public Sub NowGetShowsOnlyTheTextOfTheTitleRightAfterTheFirstItemStartTag()
         Dim f = StartMain(Feed("rss.xml", "<rss version=""2.0""><channel><title>チャンネル</title>" &
             "<image><title>画像</title></image><item><link>x</link><title>後ろの題</title></item>" &
-            "<item><title>見出し</title></item><item><title>三つ目</title></item></channel></rss>"))
+            "<item><title>見出し &amp; <![CDATA[<速報>]]></title></item><item><title>三つ目</title></item></channel></rss>"))
         f.timCheck.Enabled = False
         f.mnuNowGet.PerformClick()
-        Assert.Equal(vbNewLine & "見出し", Headline(f))
+        Assert.Equal(vbNewLine & "見出し & <速報>", Headline(f))
         Assert.True(f.Visible)
         PumpUntil(Function() f.NewsSokuCnt = 1)
     End Sub
