@@ -41,9 +41,10 @@ Public Class frmMain
         sf.LineAlignment = StringAlignment.Near '文字の垂直位置を上揃え
         Dim gpath As New GraphicsPath()
         gpath.Reset()
+        Dim ff As New FontFamily(FontName)
         ' gx is the horizontal centre because of the alignment. FontSize is used as the em height
         ' in path units, not points.
-        gpath.AddString(Text, New FontFamily(FontName), 0, FontSize, New PointF(gx, gy), sf)
+        gpath.AddString(Text, ff, 0, FontSize, New PointF(gx, gy), sf)
         gpath.CloseFigure()
         ' The pen is centred on the glyph outline and the fill is drawn over it, so only the outer
         ' half stays visible: (2 + 2) / 2 = 2 px for FutiSize 2.
@@ -52,6 +53,8 @@ Public Class frmMain
         g.FillPath(Brushes.White, gpath)
         gpath.Dispose()
         p.Dispose()
+        ff.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>
@@ -63,11 +66,12 @@ Public Class frmMain
         Dim WWidth As Integer = CInt(Me.Width / 2)
         ' TransparencyKey is Brown, so clearing to Brown makes the whole form see-through and only
         ' the outlined text drawn afterwards stays visible.
-        Me.CreateGraphics.Clear(Color.Brown)
+        Dim g As Graphics = Me.CreateGraphics
+        g.Clear(Color.Brown)
         Select Case NewsSokuCnt
             Case 0
                 PlaySound(Sets.SndFileName, 0, SND_ASYNC)
-                Me.DrawFutiMoji(vbNewLine & Sets.NewsName, Me.CreateGraphics, Sets.FontName, Sets.FontSize, 2, WWidth, 0)
+                Me.DrawFutiMoji(vbNewLine & Sets.NewsName, g, Sets.FontName, Sets.FontSize, 2, WWidth, 0)
                 ' Settings are in seconds: ShowNews = 1 gives 1000 ms.
                 timShowText.Interval = 1000 * Sets.ShowNews
                 Me.Focus()
@@ -75,25 +79,27 @@ Public Class frmMain
                 timShowText.Interval = 1000 * Sets.HideNews
             Case 2
                 PlaySound(Sets.SndFileName, 0, SND_ASYNC)
-                Me.DrawFutiMoji(vbNewLine & Sets.NewsName, Me.CreateGraphics, Sets.FontName, Sets.FontSize, 2, WWidth, 0)
+                Me.DrawFutiMoji(vbNewLine & Sets.NewsName, g, Sets.FontName, Sets.FontSize, 2, WWidth, 0)
                 timShowText.Interval = 1000 * Sets.ShowNews
                 Me.Focus()
             Case 3
                 timShowText.Interval = 1000 * Sets.HideNews
             Case 4
-                Me.DrawFutiMoji(NowRSS, Me.CreateGraphics, Sets.FontName, Sets.FontSize, 2, WWidth, 0)
+                Me.DrawFutiMoji(NowRSS, g, Sets.FontName, Sets.FontSize, 2, WWidth, 0)
                 timShowText.Interval = 1000 * MainShowTime
                 Me.Focus()
             Case 5
-                Me.DrawFutiMoji(vbNewLine & Sets.NewsName & "(終)", Me.CreateGraphics, Sets.FontName, Sets.FontSize, 2, WWidth, 0)
+                Me.DrawFutiMoji(vbNewLine & Sets.NewsName & "(終)", g, Sets.FontName, Sets.FontSize, 2, WWidth, 0)
                 timShowText.Interval = 1000 * Sets.ShowNews
                 Me.Focus()
             Case 6
                 NewsSokuCnt = 0
                 timShowText.Enabled = False
                 Me.Visible = False
+                g.Dispose()
                 Exit Sub
         End Select
+        g.Dispose()
         NewsSokuCnt = NewsSokuCnt + 1
     End Sub
 
@@ -168,10 +174,13 @@ Public Class frmMain
         ' The path is relative, so option.xml is resolved against the working directory.
         If File.Exists("option.xml") Then
             fs = New System.IO.FileStream("option.xml", System.IO.FileMode.Open)
-            Dim deserializedData As Mods.OptionClass = _
-                    DirectCast(serializer.Deserialize(fs), Mods.OptionClass)
-            Sets = deserializedData
-            fs.Close()
+            Try
+                Dim deserializedData As Mods.OptionClass = _
+                        DirectCast(serializer.Deserialize(fs), Mods.OptionClass)
+                Sets = deserializedData
+            Finally
+                fs.Close()
+            End Try
         Else
             Sets.RSSAddress = InputBox("設定ファイルが存在しません。初期設定を行います。" & vbNewLine & _
                                        "(初回起動時は通常の動作です。)" & vbNewLine & _

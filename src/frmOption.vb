@@ -125,7 +125,11 @@ Partial Public Class frmOption
         Dim objStream As New FileStream("option.xml", FileMode.Open)
         Dim objOption As OptionClass
 
-        objOption = objSerial.Deserialize(objStream)
+        Try
+            objOption = objSerial.Deserialize(objStream)
+        Finally
+            objStream.Close()
+        End Try
 
         txtNewsName.Text = objOption.NewsName
         txtShowNews.Text = objOption.ShowNews
@@ -134,8 +138,6 @@ Partial Public Class frmOption
         txtAddress.Text = objOption.RSSAddress
         txtCallServer.Text = objOption.CallServer
         dlgFont.Font = New Font(objOption.FontName, objOption.FontSize, FontStyle.Regular)
-
-        objStream.Close()
 
         ' Filling the fields above fires their change handlers, which enable Apply, so it is
         ' turned off again once loading is done.
