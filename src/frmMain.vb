@@ -151,7 +151,10 @@ Public Class frmMain
 
     Private Sub timCheck_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles timCheck.Elapsed
         timShowText.Enabled = False
+        ' The check is off while an error box is open, so no further box stacks up behind it.
+        timCheck.Enabled = False
         readNowRSS()
+        timCheck.Enabled = True
         ' In VB, Nothing equals "", so a first read that finds no title does not trigger the
         ' display.
         If BeforeRSS <> NowRSS Then
