@@ -178,9 +178,7 @@ Public Class frmMain
         If File.Exists("option.xml") Then
             fs = New System.IO.FileStream("option.xml", System.IO.FileMode.Open)
             Try
-                Dim deserializedData As Mods.OptionClass = _
-                        DirectCast(serializer.Deserialize(fs), Mods.OptionClass)
-                Sets = deserializedData
+                Sets = serializer.Deserialize(fs)
             Finally
                 fs.Close()
             End Try

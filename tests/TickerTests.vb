@@ -1,5 +1,5 @@
 ''' <summary>
-''' The jobs of the ticker, each through frmMain as the program starts it, in a working folder of
+''' What the ticker does, each through frmMain as the program starts it, in a working folder of
 ''' the test's own. Feeds are files reached by file:// address; dialogs are answered by a timer.
 ''' </summary>
 Public Class TickerTests
